@@ -1,0 +1,68 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Each test writes its own settings and data files, starts the program's objects as Sub Main
+''' does, fills the print-range form and prints as its print button does, then reads what
+''' Document.Print writes to standard output. Sales: store 1 in two rows, store 3 with no sales.
+''' </summary>
+Public Class PrintTests
+
+    Private Shared ReadOnly mstrData() As String = {
+        "TENPO,D_KOSU,D_URKEI,D_DKEI,D_UKEI,ZD_URKEI,D_ARAKIN,W_KOSU,W_URKEI,W_DKEI,W_UKEI,ZW_URKEI,W_ARAKIN,M_KOSU,M_URKEI,M_DKEI,M_UKEI,ZM_URKEI,M_ARAKIN",
+        "2,40,120000,1500,800,100000,30000,260,780000,9000,5000,800000,195000,1100,3300000,40000,21000,3000000,825000",
+        "1,25,80000,1000,500,80000,-4000,180,540000,6000,3500,500000,120000,750,2250000,25000,14000,2500000,540000",
+        "3,0,0,0,0,50000,0,12,30000,300,100,0,0,0,0,0,0,160000,0",
+        "1,15,50000,600,200,40000,12000,90,270000,3000,1500,300000,70000,400,1200000,13000,7000,1100000,290000"}
+
+    ''' <summary>Writes the files and starts the objects as Sub Main does; strIni lines override the defaults.</summary>
+    Private Shared Sub sub起動(ByVal strIni() As String, ByVal strData() As String)
+        Dim strDir = Path.Combine(Path.GetTempPath(), "SK3006Tests", Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strDir)
+        File.WriteAllLines(Path.Combine(strDir, "uriage.csv"), strData)
+        File.WriteAllLines(Path.Combine(strDir, "tenpo.csv"), {"TENPO,TENPO_NM", "1,本店", "2,駅前店", "3,郊外店"})
+        File.WriteAllLines(Path.Combine(strDir, "SK3006.ini"), {"TITLE=店舗別売上日報", "DATAFILE=uriage.csv", "TENPOFILE=tenpo.csv", "ITEM1=*店舗,1,1,1", "ITEM3=*日付,1,2,0"}.Concat(strIni))
+        sub初期処理(Path.Combine(strDir, "SK3006.ini"))
+    End Sub
+
+    ''' <summary>Types the store range 1 to 3 and strDate and prints; returns the printed text.</summary>
+    Private Shared Function fnc印刷(ByVal strDate As String) As String
+        gFrmプリント範囲.txt店舗From.Text = "1"
+        gFrmプリント範囲.txt店舗To.Text = "3"
+        gFrmプリント範囲.txt日付From.Text = strDate
+        Dim objOut = Console.Out
+        Dim sw As New StringWriter
+        Console.SetOut(sw)
+        Try
+            gFrmプリント範囲.sub印刷処理()
+        Finally
+            Console.SetOut(objOut)
+        End Try
+        Return sw.ToString
+    End Function
+
+    <Fact>
+    Public Sub 起動_設定と印刷範囲画面()
+        sub起動({"ITEM4=大分類,0,3,1"}, mstrData)
+        gFrmプリント範囲.Show()
+        Dim lstControls = gFrmプリント範囲.Controls.Cast(Of Control).ToList
+        gFrmプリント範囲.Close()
+        Assert.Contains("店舗別売上日報", gFrmプリント範囲.Text)
+        Assert.Equal({"*店舗", "から", "*日付"}, lstControls.OfType(Of Label).Select(Function(l) l.Text))
+        Assert.Contains(gFrmプリント範囲.txt店舗To, lstControls)
+        Assert.DoesNotContain(gFrmプリント範囲.txt日付To, lstControls)
+        Assert.DoesNotContain(gFrmプリント範囲.txt大分類From, lstControls)
+    End Sub
+
+    <Fact>
+    Public Sub 見出し_項目名と日付と期間()
+        sub起動({"HEADER1=コード", "HEADER4=見出し4", "HEADER7=売上金額", "HEADER23=粗利率"}, mstrData)
+        Dim strOut = fnc印刷("2026/02/01")
+        Assert.Matches("2026/02/01 +2026/01/26-2026/02/01 +2026/02/01-2026/02/28", strOut)
+        Assert.Matches("(?m)^ +コード .*売上金額", strOut)
+        Assert.Contains("粗利率", strOut)
+        Assert.DoesNotContain("見出し4", strOut)
+    End Sub
+End Class
