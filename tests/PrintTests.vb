@@ -65,4 +65,20 @@ Public Class PrintTests
         Assert.Contains("粗利率", strOut)
         Assert.DoesNotContain("見出し4", strOut)
     End Sub
+
+    <Fact>
+    Public Sub 明細と店舗小計()
+        sub起動({}, mstrData)
+        Dim strOut = fnc印刷("2026/12/15")
+        ' Store 1's first row: share of the all-store sales, ratio to last year, a negative margin.
+        Assert.Matches("1 +本店 +25 +80,000 +32\.00% +180 +540,000 +33\.33% +750 +2,250,000 +33\.33%\r?\n" &
+                       "# +100\.00% +-4,000 +-5\.00% +108\.00% +120,000 +22\.22% +90\.00% +540,000 +24\.00%\r?\n" &
+                       "# +1,000 +500 +6,000 +3,500", strOut)
+        ' Its subtotal sums both rows and recomputes the ratio and the margin from the sums.
+        Assert.Matches("＜店舗計＞ +40 +130,000 +270 +810,000 +1,150 +3,450,000\r?\n" &
+                       " +108\.33% +8,000 +6\.15% +101\.25% +190,000 +23\.46% +95\.83% +830,000 +24\.06%\r?\n" &
+                       " +1,600 +700 +9,000 +5,000 +38,000 +21,000", strOut)
+        Assert.Matches("店舗: +店舗合計", strOut)
+        Assert.Matches("99999 +80 +250,000 +100\.00% +542 +1,620,000 +100\.00% +2,250 +6,750,000 +100\.00%", strOut)
+    End Sub
 End Class
