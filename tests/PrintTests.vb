@@ -81,4 +81,78 @@ Public Class PrintTests
         Assert.Matches("店舗: +店舗合計", strOut)
         Assert.Matches("99999 +80 +250,000 +100\.00% +542 +1,620,000 +100\.00% +2,250 +6,750,000 +100\.00%", strOut)
     End Sub
+
+    <Fact>
+    Public Sub ゼロ売上_比率は0()
+        sub起動({}, mstrData)
+        Dim strOut = fnc印刷("2026/12/15")
+        ' Store 3: no day or month sales, no week sales last year, no week gross profit.
+        Assert.Matches("3 +郊外店 +0 +0 +0\.00% +12 +30,000 +1\.85% +0 +0 +0\.00%\r?\n" &
+                       "# +0\.00% +0 +0\.00% +0\.00% +0 +0\.00% +0\.00% +0 +0\.00%", strOut)
+        Assert.Matches("＜店舗計＞ +0 +0 +12 +30,000 +0 +0\r?\n" &
+                       " +0\.00% +0 +0\.00% +0\.00% +0 +0\.00% +0\.00% +0 +0\.00%", strOut)
+    End Sub
+
+    <Fact>
+    Public Sub 検索条件_項目とレジプラス()
+        sub起動({}, mstrData)
+        Assert.Matches("(?m)^ +店舗 +1 +から +3 +日付 +2026/12/15$", fnc印刷("2026/12/15"))
+        ' Without a To box the store shows From only, unless the RegiPlus flag shows slot 1's range.
+        sub起動({"ITEM1=*店舗,1,1,0"}, mstrData)
+        Assert.Matches("(?m)^ +店舗 +1 +日付 +2026/12/15$", fnc印刷("2026/12/15"))
+        sub起動({"ITEM1=*店舗,1,1,0", "SK3006FLAG=1"}, mstrData)
+        Assert.Matches("(?m)^ +店舗 +1 +から +3 +日付 +2026/12/15$", fnc印刷("2026/12/15"))
+    End Sub
+
+    <Fact>
+    Public Sub ページ番号_店舗内と通し()
+        ' Eight rows of store 1 fill two pages.
+        Dim strData = mstrData.Take(2).Concat(Enumerable.Repeat(mstrData(2), 8)).ToArray
+        Dim fncPages = Function(strOut As String) Regex.Matches(strOut, "SEQ: \d+ +(.+)").Cast(Of Match).Select(Function(m) Regex.Replace(m.Groups(1).Value, " +", " "))
+        sub起動({}, strData)
+        Assert.Equal({"1 / 2 頁", "2 / 2 頁", "1 / 1 頁", "1 / 1 頁"}, fncPages(fnc印刷("2026/12/15")))
+        sub起動({"TOTALPAGE=1"}, strData)
+        Assert.Equal({"1 頁", "2 頁", "3 頁", "4 頁"}, fncPages(fnc印刷("2026/12/15")))
+    End Sub
+
+    <Fact>
+    Public Sub ヘッダー_プログラムと印字連番と日時()
+        sub起動({}, mstrData)
+        Dim strOut = fnc印刷("2026/12/15")
+        Assert.Contains("店舗別売上日報", strOut)
+        Assert.Contains("PGMID: SK3006   VER: " & GetType(frmプリント範囲).Assembly.GetName.Version.ToString & "   SEQ: 1 ", strOut)
+        Dim dtm印字 = Date.ParseExact(Regex.Match(strOut, "印字日時 : (\S+ \S+)").Groups(1).Value, "yyyy年MM月dd日 HH:mm:ss", Nothing)
+        Assert.InRange(dtm印字, Now.AddMinutes(-1), Now)
+        Assert.Contains("SEQ: 2 ", fnc印刷("2026/12/15"))
+        gobjCommDB.mintPrintSEQ_999 = 999
+        Assert.Contains("SEQ: 1 ", fnc印刷("2026/12/15"))
+    End Sub
+
+    <Fact>
+    Public Sub しおり_明細行ごと()
+        sub起動({}, mstrData)
+        Dim lstBookmarks = fnc印刷("2026/12/15").Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.StartsWith("bookmark: "))
+        Assert.Equal({"bookmark: (店舗：1)本店  page 1", "bookmark: (店舗：1)本店  page 1", "bookmark: (店舗：2)駅前店  page 2",
+                      "bookmark: (店舗：3)郊外店  page 3", "bookmark: (店舗：99999)  page 4"}, lstBookmarks)
+    End Sub
+
+    <Fact>
+    Public Sub 網掛け_一行おきに店舗ごと()
+        sub起動({}, mstrData)
+        Dim strOut = fnc印刷("2026/12/15")
+        Assert.Matches("(?m)^# 1 +本店 +25 ", strOut)
+        Assert.Matches("(?m)^  1 +本店 +15 ", strOut)
+        Assert.Matches("(?m)^# 2 +駅前店 ", strOut)
+        Assert.Matches("(?m)^# 3 +郊外店 ", strOut)
+    End Sub
+
+    <Fact>
+    Public Sub 進捗_行数まで()
+        sub起動({}, mstrData)
+        fnc印刷("2026/12/15")
+        Dim pgbBar = CType(gcntFP.Controls(0), ProgressBar)
+        Assert.Equal(5, pgbBar.Maximum)
+        Assert.Equal(5, pgbBar.Value)
+        Assert.False(gcntFP.Visible)
+    End Sub
 End Class
