@@ -61,6 +61,7 @@ Public Module modSK3006
         gHeaderTitle = fnc設定値("TITLE")
         gintIniTotalPage = CInt(Val(fnc設定値("TOTALPAGE")))
         gintSK3006Flag = CInt(Val(fnc設定値("SK3006FLAG")))
+        ' Boxed once, so that SetValue fills this one copy.
         Dim objHeader As ValueType = New 帳票ヘッダー項目Data
         For n = 1 To 23
             GetType(帳票ヘッダー項目Data).GetField("mstrHeaderNm" & n).SetValue(objHeader, fnc設定値("HEADER" & n))

@@ -145,7 +145,7 @@ Public Class ActiveReport
             Dim strFormat = If(txt Is Nothing, "", txt.OutputFormat)
             If txt IsNot Nothing AndAlso (txt.SummaryType = SummaryType.SubTotal OrElse txt.SummaryType = SummaryType.GrandTotal) Then
                 Dim intFrom = If(txt.SummaryType = SummaryType.SubTotal, CType(Sections(txt.SummaryGroup), GroupHeader).mintStartRow, 0)
-                txt.Text = fncText(mlstRows.Skip(intFrom).Sum(Function(r) If(IsNumeric(fncValue(r, txt.DataField)), CDec(fncValue(r, txt.DataField)), 0D)), strFormat)
+                txt.Text = fncText(mlstRows.Skip(intFrom).Select(Function(r) fncValue(r, txt.DataField)).Where(Function(v) IsNumeric(v)).Sum(Function(v) CDec(v)), strFormat)
             ElseIf objControl.DataField <> "" Then
                 objControl.Text = fncText(fncValue(dicRow, objControl.DataField), strFormat)
             End If
