@@ -40,16 +40,17 @@ Public Class clsCommDB
         dtrTotal("TENPO") = 99999
         gdtbMain.Rows.Add(dtrTotal)
 
+        Dim strTotalColumns() As String = {"D_URKEI", "W_URKEI", "M_URKEI"}
         gdtbTenpoTotal = New DataTable
         gdtbTenpoTotal.Columns.Add("TENPO", GetType(Integer))
-        For Each strColumn In {"D_URKEI", "W_URKEI", "M_URKEI"}
+        For Each strColumn In strTotalColumns
             gdtbTenpoTotal.Columns.Add(strColumn, GetType(Decimal))
         Next
         gdtbTenpoTotal.PrimaryKey = {gdtbTenpoTotal.Columns("TENPO")}
         For Each dtrRow As DataRow In gdtbMain.Rows
             Dim dtrTenpo = gdtbTenpoTotal.Rows.Find(dtrRow("TENPO"))
             If dtrTenpo Is Nothing Then dtrTenpo = gdtbTenpoTotal.Rows.Add(dtrRow("TENPO"), 0D, 0D, 0D)
-            For Each strColumn In {"D_URKEI", "W_URKEI", "M_URKEI"}
+            For Each strColumn In strTotalColumns
                 dtrTenpo(strColumn) += dtrRow(strColumn)
             Next
         Next

@@ -71,6 +71,7 @@ Public Class ActiveReport
         Dim lstHeaders = Sections.OfType(Of GroupHeader).ToList
         ' The footer of the innermost header comes first in the layout.
         Dim lstFooters = Sections.OfType(Of GroupFooter).Reverse.ToList
+        Dim objDetail = Sections.OfType(Of Detail).FirstOrDefault
         Dim dicPrev As Dictionary(Of String, Object) = Nothing
 
         RaiseEvent DataInitialize(Me, EventArgs.Empty)
@@ -96,7 +97,7 @@ Public Class ActiveReport
                 subPrint(lstHeaders(n), dicRow)
             Next
             mlstRows.Add(dicRow)
-            subPrint(Sections.OfType(Of Detail).FirstOrDefault, dicRow)
+            subPrint(objDetail, dicRow)
             dicPrev = dicRow
         Loop
         If dicPrev IsNot Nothing Then subCloseGroups(lstHeaders, lstFooters, 0, dicPrev)
