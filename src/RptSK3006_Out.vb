@@ -19,7 +19,7 @@ Public Class RptSK3006_Out
     ''' Row-shading counter for Detail_Format. DataInitialize and GrpFTENPO_Format both set it to 0,
     ''' so the first line of the report and of every store group is shaded.
     ''' </summary>
-    Dim i As Integer = 1
+    Dim mint網掛けCnt As Integer = 1
     Dim mintGyo As Integer      '現在の行を数える
     Dim mintDataMax As Integer  '最大レコード数(店舗)
     ''' <summary>
@@ -461,7 +461,7 @@ Public Class RptSK3006_Out
 
 
         ' Paging and row counters are reset for each run. mintI is not among them.
-        i = 0
+        mint網掛けCnt = 0
         mintPage = 0
         mintGyo = 0
         mbln1LinePrint = True
@@ -657,7 +657,7 @@ Public Class RptSK3006_Out
         Me.Detail.AddBookmark("(店舗：" & txtTENPO_CD.Text & ")" & txtTENPO_NM.Text)
 
         'スタイル全書き直し　
-        If (i Mod 2) = 0 Then
+        If (mint網掛けCnt Mod 2) = 0 Then
             Detail.BackColor = Color.Gainsboro
         Else
             Detail.BackColor = Nothing
@@ -665,7 +665,7 @@ Public Class RptSK3006_Out
 
         ' Counts formatted detail lines since the last reset in DataInitialize or
         ' GrpFTENPO_Format.
-        i += 1
+        mint網掛けCnt += 1
 
     End Sub
 
@@ -1115,7 +1115,7 @@ Public Class RptSK3006_Out
         End If
 
         ' Restarts the shading count, so the first line of the next store is shaded again.
-        i = 0
+        mint網掛けCnt = 0
 
     End Sub
 
