@@ -484,7 +484,7 @@ Public Class RptSK3006_Out
     ''' mintI by one. With an empty gdtbMain, the first call already returns EOF and no detail line
     ''' prints.
     ''' </summary>
-    Private Sub RptSK3006_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub RptSK3006_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
         Dim m As Integer = gdtbMain.Columns.Count
         Dim icol_cnt As Integer 'Column数のカウンタ
         Dim find(1) As Object
