@@ -485,12 +485,8 @@ Public Class RptSK3006_Out
     ''' prints.
     ''' </summary>
     Private Sub RptSK3006_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
-        Dim m As Integer = gdtbMain.Columns.Count
-        Dim icol_cnt As Integer 'Column数のカウンタ
-        Dim find(1) As Object
         Dim target(0) As Object
         Dim dtrow_i As DataRow
-        icol_cnt = 0
 
         ' mintI runs from 0 to mintDitailMax - 1. Once it passes the last row, EOF ends the data.
         If mintI > (mintDitailMax - 1) Then
@@ -1046,12 +1042,7 @@ Public Class RptSK3006_Out
     ''' </summary>
     Private Sub GrpFTENPO_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrpFTENPO.Format
 
-        Dim target(0) As Object
-        Dim dtrow_i As DataRow
-
         '前年比
-        target(0) = 99999
-        dtrow_i = gdtbTenpoTotal.Rows.Find(target)
 
         '----------------------------------------------------------------
         ' 前年比：当年・・・D,W,M列
@@ -1062,17 +1053,11 @@ Public Class RptSK3006_Out
             txttenpo_D_ZENNEN.Text = (Format((CDec(txtTENPO_D_kingaku.Text) / CDec(txtTENPO_ZD_KINGAKU.Text) * 100), "###0.00") & "%")
         End If
 
-        target(0) = 99999
-        dtrow_i = gdtbTenpoTotal.Rows.Find(target)
-
         If (CDec(txttenpo_W_kingaku.Text) = 0) Or (CDec(txtTENPO_ZW_KINGAKU.Text) = 0) Then
             txttenpo_W_ZENNEN.Text = (Format(0, "###0.00") & "%")
         Else
             txttenpo_W_ZENNEN.Text = (Format((CDec(txttenpo_W_kingaku.Text) / CDec(txtTENPO_ZW_KINGAKU.Text) * 100), "###0.00") & "%")
         End If
-
-        target(0) = 99999
-        dtrow_i = gdtbTenpoTotal.Rows.Find(target)
 
         If (CDec(txttenpo_M_kingaku.Text) = 0) Or (CDec(txtTENPO_ZM_KINGAKU.Text) = 0) Then
             txttenpo_M_ZENNEN.Text = (Format(0, "###0.00") & "%")
