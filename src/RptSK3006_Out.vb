@@ -1042,8 +1042,6 @@ Public Class RptSK3006_Out
     ''' </summary>
     Private Sub GrpFTENPO_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrpFTENPO.Format
 
-        '前年比
-
         '----------------------------------------------------------------
         ' 前年比：当年・・・D,W,M列
         '----------------------------------------------------------------
